@@ -671,7 +671,7 @@ Public Class Form1
                     End If
                 End With
             ElseIf savedirectory <> "" Then
-                filename = System.IO.Path.GetDirectoryName(savedirectory) + "\" + Sheetinfo(SheetIX).FileName + "_Pos_" + Format(k, "000") + System.IO.Path.GetExtension(savedirectory)
+                filename = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(savedirectory), Sheetinfo(SheetIX).FileName + "_Pos_" + Format(k, "000") + System.IO.Path.GetExtension(savedirectory))
                 ' If the first dialog got an extension other than jpg or tif, no case matches here
                 ' and nothing more is written.
                 Select Case UCase(IO.Path.GetExtension(savedirectory))
