@@ -252,9 +252,15 @@ Public Class Form1
                 rowpos = rowpos - 1
             End If
         End If
+        ' Left from column 1 lands on column 10 of the previous row, which a block ending before
+        ' column 10 takes as that row's last column.
         If columnpos > LastColumnpos Then
-            columnpos = FirstColumnpos
-            rowpos = rowpos + 1
+            If ParDirection = "LEFT" Then
+                columnpos = LastColumnpos
+            Else
+                columnpos = FirstColumnpos
+                rowpos = rowpos + 1
+            End If
         End If
 
         Parposition = ((rowpos - 1) * 10) + columnpos
@@ -345,6 +351,9 @@ Public Class Form1
             YPosition = Sheetinfo(SheetIX).Yposition + ((rowpos) * GLBStampHeight) - GLBMargin
 
             PictureBox1.SizeMode = PictureBoxSizeMode.Zoom
+            ' The stamp shown before and its unmarked copy are let go before new ones are made.
+            If ManipulatedBitmap IsNot Nothing Then ManipulatedBitmap.Dispose()
+            If SaveOldImage IsNot Nothing Then SaveOldImage.Dispose()
             ManipulatedBitmap = MyFunctions.PartOfImage(OriginalBitmap, XPosition, YPosition, GLBStampWidth + (2 * GLBMargin), GLBStampHeight + (2 * GLBMargin))
             ' An unmarked copy is kept so copying and saving cut from the stamp without the red
             ' selection rectangle drawn on ManipulatedBitmap.
@@ -375,6 +384,7 @@ Public Class Form1
         ' SaveOldImage.
         GLBStartPoint.X = CInt(Int((GLBStartPoint.X / GLBScaleFaktor)))
         GLBStartPoint.Y = CInt(Int((GLBStartPoint.Y / GLBScaleFaktor)))
+        GLBEndPoint = GLBStartPoint
 
     End Sub
     Private Sub PictureBox1_MouseMove(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseMove
@@ -409,12 +419,13 @@ Public Class Form1
             End Using
             PictureBox1.Refresh()
         End If
+        newPen.Dispose()
 
     End Sub
     Private Sub PictureBox1_MouseUp(sender As Object, e As MouseEventArgs) Handles PictureBox1.MouseUp
-        ' Edit is enabled only when a drag started with a sheet loaded.
+        ' Edit is enabled only when a drag started with a sheet loaded and marked more than a point.
         If (GLBSheetLoaded And GLBSwMouseDown) = True Then
-            EditMenuItem.Enabled = True
+            EditMenuItem.Enabled = (GLBStartPoint <> GLBEndPoint)
         End If
         GLBSwMouseDown = False
     End Sub
