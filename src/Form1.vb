@@ -631,7 +631,7 @@ Public Class Form1
         Dim rowpos As Int32
         Dim FirstRowpos As Int32
         Dim columnpos As Int32
-        Dim FirstColumnpos1 As Int32
+        Dim FirstColumnpos As Int32
         Dim YPosition As Int32
         Dim XPosition As Int32
         Dim filename As String
@@ -648,8 +648,8 @@ Public Class Form1
             rowpos = rowpos - FirstRowpos
 
             columnpos = ((k - 1) Mod 10)
-            FirstColumnpos1 = ((GLBPosFirst - 1) Mod 10)
-            columnpos = columnpos - FirstColumnpos1
+            FirstColumnpos = ((GLBPosFirst - 1) Mod 10)
+            columnpos = columnpos - FirstColumnpos
             XPosition = Sheetinfo(SheetIX).Xposition + (columnpos * GLBStampWidth) - GLBMargin
             YPosition = Sheetinfo(SheetIX).Yposition + ((rowpos) * GLBStampHeight) - GLBMargin
 
