@@ -130,7 +130,7 @@ Public Class Form1
                     End If
                 End If
                 FPosition.BackColor = System.Drawing.Color.LightPink
-            Case 48 To 57
+            Case Keys.D0 To Keys.D9
                 e.Handled = True
                 If GLBLastKeySHowStamps = True Then
                     GLBLastKeySHowStamps = False
