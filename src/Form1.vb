@@ -460,8 +460,6 @@ Public Class Form1
                     EditMenuItem.Enabled = False
                     ShowMenuItem.Enabled = False
 
-                    Dim filnavn As String
-                    filnavn = System.IO.Path.GetFileNameWithoutExtension(.FileName)
                     ' The sheet is looked up by file name without extension; -1 means the name is
                     ' not known.
                     GLBMasterIX = MyFunctions.FindSheetIX(System.IO.Path.GetFileNameWithoutExtension(.FileName))
